@@ -1,0 +1,157 @@
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs each test on one UI thread, where the program's default form instances live, and answers
+''' the modal boxes and dialogs that the program opens.
+''' </summary>
+Friend Module Harness
+    Private uiControl As Control
+    Private WithEvents dialogTimer As System.Windows.Forms.Timer
+    Private ReadOnly handled As New HashSet(Of Form)
+    Private ReadOnly boxAnswers As New Queue(Of DialogResult)
+    Private ReadOnly dialogHandlers As New Queue(Of Action(Of Form))
+    Private failure As Exception
+
+    ''' <summary>
+    ''' The text of every message box shown since the test started.
+    ''' </summary>
+    Friend ReadOnly Messages As New List(Of String)
+
+    Friend Sub RunOnUi(ByVal test As Action)
+        If uiControl Is Nothing Then StartUiThread()
+        uiControl.Invoke(Sub()
+                             Messages.Clear()
+                             boxAnswers.Clear()
+                             dialogHandlers.Clear()
+                             failure = Nothing
+                             Try
+                                 test()
+                             Catch ex As Exception
+                                 failure = If(failure, ex)
+                             End Try
+                         End Sub)
+        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    Private Sub StartUiThread()
+        Dim ready As New ManualResetEvent(False)
+        ' The program's settings go to a registry of the tests' own.
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Path.GetTempPath(), "mkvdisplay-tests-registry"))
+        Dim t As New Thread(Sub()
+                                uiControl = New Control()
+                                uiControl.CreateControl()
+                                dialogTimer = New System.Windows.Forms.Timer With {.Interval = 50}
+                                dialogTimer.Start()
+                                ready.Set()
+                                Application.Run()
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        ready.WaitOne()
+    End Sub
+
+    ''' <summary>
+    ''' The next message box is closed with this answer; one with no answer queued gets OK.
+    ''' </summary>
+    Friend Sub AnswerBox(ByVal answer As DialogResult)
+        boxAnswers.Enqueue(answer)
+    End Sub
+
+    ''' <summary>
+    ''' The next dialog that is not a message box is handed to handler, which must close it.
+    ''' </summary>
+    Friend Sub AnswerDialog(Of T As Form)(ByVal handler As Action(Of T))
+        dialogHandlers.Enqueue(Sub(f) handler(DirectCast(f, T)))
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next file dialog with path, as a user types it and clicks Open or Save.
+    ''' </summary>
+    Friend Sub AnswerFileDialog(ByVal path As String)
+        AnswerDialog(Of Form)(Sub(f)
+                                  Dim name As ComboBox = Descendants(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                  name.Text = path
+                                  CType(f.AcceptButton, Button).PerformClick()
+                              End Sub)
+    End Sub
+
+    Private Function Descendants(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(child) {child}.Concat(Descendants(child)))
+    End Function
+
+    Private Sub dialogTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles dialogTimer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not f.Modal OrElse Not f.Visible OrElse Not handled.Add(f) Then Continue For
+            Try
+                Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                If text IsNot Nothing Then
+                    Messages.Add(CStr(text.GetValue(f)))
+                    f.DialogResult = If(boxAnswers.Count > 0, boxAnswers.Dequeue(), DialogResult.OK)
+                ElseIf dialogHandlers.Count > 0 Then
+                    dialogHandlers.Dequeue()(f)
+                Else
+                    Throw New InvalidOperationException("No answer for the dialog " & f.Text)
+                End If
+            Catch ex As Exception
+                failure = If(failure, ex)
+                f.DialogResult = DialogResult.Cancel
+            End Try
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Starts the program's main window anew, as a new run of the program does, and returns it.
+    ''' </summary>
+    Friend Function StartProgram() As MKVInfo
+        Global.MKVDisplay.My.MyProject.Forms.MKVInfo = Nothing
+        GenCode.MKVItems.Clear()
+        mandatoryItemsHash.Clear()
+        NameToID.Clear()
+        fileName = Nothing
+        hexEdit = False
+        cancel = False
+        Dim main As MKVInfo = Global.MKVDisplay.My.MyProject.Forms.MKVInfo
+        main.Show()
+        Return main
+    End Function
+
+    ''' <summary>
+    ''' File > Open of path in a freshly started program.
+    ''' </summary>
+    Friend Function OpenInProgram(ByVal path As String) As MKVInfo
+        Dim main As MKVInfo = StartProgram()
+        AnswerFileDialog(path)
+        main.mnuFileOpen.PerformClick()
+        Return main
+    End Function
+
+    ''' <summary>
+    ''' Calls one of the form's own private members, as its event handlers do.
+    ''' </summary>
+    Friend Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args As Object()) As Object
+        Try
+            Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
+        Catch ex As TargetInvocationException
+            ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Every node's text, one per line, indented by depth.
+    ''' </summary>
+    Friend Function TreeText(ByVal nodes As TreeNodeCollection, Optional ByVal indent As String = "") As String
+        Dim s As New System.Text.StringBuilder
+        For Each tn As TreeNode In nodes
+            s.AppendLine(indent & tn.Text)
+            s.Append(TreeText(tn.Nodes, indent & "  "))
+        Next
+        Return s.ToString()
+    End Function
+
+End Module
