@@ -241,7 +241,7 @@ Public Class Validation
         ' Keys are element names as taken from the text before the first space in a node.
         ' Dictionary.Add throws on a duplicate key, so this must run only once per form instance.
         CheckNodeFunctions.Add("EBMLMaxIDLength", AddressOf ValidateEBMLMaxIDLength)
-        CheckNodeFunctions.Add("EBMLMaxSize", AddressOf ValidateEBMLMaxSize)
+        CheckNodeFunctions.Add("EBMLMaxSizeLength", AddressOf ValidateEBMLMaxSize)
         CheckNodeFunctions.Add("Seek", AddressOf ValidateSeekPoint)
         CheckNodeFunctions.Add("DocType", AddressOf ValidateDocType)
         CheckNodeFunctions.Add("DocTypeVersion", AddressOf ValidateVersion)
@@ -256,9 +256,9 @@ Public Class Validation
         CheckNodeFunctions.Add("Chapters", AddressOf ValidateChapters)
         CheckNodeFunctions.Add("Cues", AddressOf ValidateCues)
         CheckNodeFunctions.Add("SeekHead", AddressOf ValidateSeekHead)
-        CheckNodeFunctions.Add("SegmentInfo", AddressOf ValidateSegmentInfo)
+        CheckNodeFunctions.Add("Info", AddressOf ValidateSegmentInfo)
         CheckNodeFunctions.Add("Tags", AddressOf ValidateTags)
-        CheckNodeFunctions.Add("TrackInfo", AddressOf ValidateTrackInfo)
+        CheckNodeFunctions.Add("Tracks", AddressOf ValidateTrackInfo)
         CheckNodeFunctions.Add("CueTrackPositions", AddressOf ValidateCueTrackPositions)
         CheckNodeFunctions.Add("Cluster", AddressOf ValidateCluster)
         CheckNodeFunctions.Add("Void", AddressOf TallyVoids)

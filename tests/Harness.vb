@@ -15,6 +15,7 @@ Friend Module Harness
     Private ReadOnly boxAnswers As New Queue(Of DialogResult)
     Private ReadOnly dialogHandlers As New Queue(Of Action(Of Form))
     Private failure As Exception
+    Private running As MKVInfo
 
     ''' <summary>
     ''' The text of every message box shown since the test started.
@@ -107,17 +108,29 @@ Friend Module Harness
     ''' <summary>
     ''' Starts the program's main window anew, as a new run of the program does, and returns it.
     ''' </summary>
-    Friend Function StartProgram() As MKVInfo
+    Friend Function StartProgram(Optional ByVal keepSettings As Boolean = False) As MKVInfo
+        If running IsNot Nothing AndAlso Not running.IsDisposed Then running.Close()
         Global.MKVDisplay.My.MyProject.Forms.MKVInfo = Nothing
+        If Not keepSettings Then Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Example Vendor", False)
         GenCode.MKVItems.Clear()
         mandatoryItemsHash.Clear()
         NameToID.Clear()
         fileName = Nothing
-        hexEdit = False
         cancel = False
-        Dim main As MKVInfo = Global.MKVDisplay.My.MyProject.Forms.MKVInfo
-        main.Show()
-        Return main
+        running = Global.MKVDisplay.My.MyProject.Forms.MKVInfo
+        running.Show()
+        Return running
+    End Function
+
+    ' Runs File > Validate and returns the Validation window's list.
+    Friend Function Validate(ByVal main As MKVInfo) As List(Of String)
+        Dim list As New List(Of String)
+        AnswerDialog(Of Validation)(Sub(v)
+                                        list.AddRange(v.lbValidStatus.Items.Cast(Of String)())
+                                        v.Close()
+                                    End Sub)
+        main.mnuValidate.PerformClick()
+        Return list
     End Function
 
     ''' <summary>
