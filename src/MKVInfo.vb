@@ -73,8 +73,10 @@ Public Class MKVInfo
         expandAll = GetBoolFromRegistry("expandAll")
         If expandAll Then mnuExpandAll.Checked = True
 
-        fontFamilyName = GetSetting("Preferences", "FontFamily")
-        fontSize = GetSetting("Preferences", "FontSize")
+        hexEdit = GetBoolFromRegistry("HexEdit")
+
+        fontFamilyName = GetSetting("Preferences", "fontFamily")
+        fontSize = GetSetting("Preferences", "fontSize")
 
         If fontFamilyName <> "" AndAlso fontSize <> "" Then
             fnt = New Font(fontFamilyName, CSng(fontSize))
