@@ -535,7 +535,7 @@ Module [Global]
         Dim tcTotal As Decimal
         Dim invisible As Boolean
         Dim lace As Integer
-        Dim laceTypes() As String = {"no", "Xiph", "EBML", "fixed-size"}
+        Dim laceTypes() As String = {"no", "Xiph", "fixed-size", "EBML"}
 
         Dim nextField As Integer = GetIntFromBytes(bytes, 0, trackNum)
         ' The two timecode bytes are combined big-endian and scaled down by 1000: &H01 &HF4 is
@@ -546,8 +546,8 @@ Module [Global]
         nextField += 2
 
         If (bytes(nextField) And &H10) > 0 Then invisible = True
-        ' Bits 2 and 3 give 0 to 3, so the laceTypes index is always in range.
-        lace = (bytes(nextField) And &HC) >> 2
+        ' The lacing bits, &H6, give 0 to 3, so the laceTypes index is always in range.
+        lace = (bytes(nextField) And &H6) >> 1
         s.Append(" (")
 
         s.Append("track number " & trackNum & ", ")
@@ -567,7 +567,7 @@ Module [Global]
         Dim tcTotal As Decimal
         Dim keyframe, invisible As Boolean
         Dim lace As Integer
-        Dim laceTypes() As String = {"no", "Xiph", "EBML", "fixed-size"}
+        Dim laceTypes() As String = {"no", "Xiph", "fixed-size", "EBML"}
 
         Dim nextField As Integer = GetIntFromBytes(bytes, 0, trackNum)
         tcTotal = CDec((CInt(bytes(nextField)) << 8) + bytes(nextField + 1))
@@ -577,7 +577,7 @@ Module [Global]
 
         If (bytes(nextField) And &H80) > 0 Then keyframe = True
         If (bytes(nextField) And &H10) > 0 Then invisible = True
-        lace = (bytes(nextField) And &HC) >> 2
+        lace = (bytes(nextField) And &H6) >> 1
         s.Append(" (")
         If keyframe Then s.Append("key, ")
 
