@@ -16,6 +16,7 @@ Friend Module Harness
     Private ReadOnly dialogHandlers As New Queue(Of Action(Of Form))
     Private failure As Exception
     Private running As MKVInfo
+    Private everyTick As Action
 
     ''' <summary>
     ''' The text of every message box shown since the test started.
@@ -28,6 +29,7 @@ Friend Module Harness
                              Messages.Clear()
                              boxAnswers.Clear()
                              dialogHandlers.Clear()
+                             everyTick = Nothing
                              failure = Nothing
                              Try
                                  test()
@@ -85,7 +87,15 @@ Friend Module Harness
         Return c.Controls.Cast(Of Control)().SelectMany(Function(child) {child}.Concat(Descendants(child)))
     End Function
 
+    ''' <summary>
+    ''' Runs action at every tick of the dialog timer, such as while the program is busy.
+    ''' </summary>
+    Friend Sub OnEveryTick(ByVal action As Action)
+        everyTick = action
+    End Sub
+
     Private Sub dialogTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles dialogTimer.Tick
+        If everyTick IsNot Nothing Then everyTick()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Modal OrElse Not f.Visible OrElse Not handled.Add(f) Then Continue For
             Try
@@ -94,7 +104,16 @@ Friend Module Harness
                     Messages.Add(CStr(text.GetValue(f)))
                     f.DialogResult = If(boxAnswers.Count > 0, boxAnswers.Dequeue(), DialogResult.OK)
                 ElseIf dialogHandlers.Count > 0 Then
-                    dialogHandlers.Dequeue()(f)
+                    ' Run after this tick, so that boxes the handler opens are answered too.
+                    Dim handler As Action(Of Form) = dialogHandlers.Dequeue()
+                    f.BeginInvoke(New Action(Sub()
+                                                 Try
+                                                     handler(f)
+                                                 Catch ex As Exception
+                                                     failure = If(failure, ex)
+                                                     f.DialogResult = DialogResult.Cancel
+                                                 End Try
+                                             End Sub))
                 Else
                     Throw New InvalidOperationException("No answer for the dialog " & f.Text)
                 End If
@@ -136,15 +155,24 @@ Friend Module Harness
     ''' <summary>
     ''' File > Open of path in a freshly started program.
     ''' </summary>
-    Friend Function OpenInProgram(ByVal path As String) As MKVInfo
-        Dim main As MKVInfo = StartProgram()
+    Friend Function OpenInProgram(ByVal path As String, Optional ByVal keepSettings As Boolean = False) As MKVInfo
+        Dim main As MKVInfo = StartProgram(keepSettings)
         AnswerFileDialog(path)
         main.mnuFileOpen.PerformClick()
         Return main
     End Function
 
     ''' <summary>
-    ''' Calls one of the form's own private members, as its event handlers do.
+    ''' Types text into a control, key by key, as a user does.
+    ''' </summary>
+    Friend Sub TypeKeys(ByVal target As Control, ByVal text As String)
+        For Each c As Char In text
+            CallPrivate(target, "OnKeyPress", New KeyPressEventArgs(c))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Calls a private or protected member, as the control's own events do.
     ''' </summary>
     Friend Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args As Object()) As Object
         Try
@@ -153,6 +181,18 @@ Friend Module Harness
             ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
             Return Nothing
         End Try
+    End Function
+
+    ''' <summary>
+    ''' The first node, depth first, whose text starts with start.
+    ''' </summary>
+    Friend Function FindNode(ByVal nodes As TreeNodeCollection, ByVal start As String) As TreeNode
+        For Each tn As TreeNode In nodes
+            If tn.Text.StartsWith(start) Then Return tn
+            Dim found As TreeNode = FindNode(tn.Nodes, start)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
     End Function
 
     ''' <summary>
