@@ -36,6 +36,12 @@ Friend Module Harness
                              Catch ex As Exception
                                  failure = If(failure, ex)
                              End Try
+                             ' Forms left to the finalizer fail in Mono at exit, so all are disposed here.
+                             If running IsNot Nothing AndAlso Not running.IsDisposed Then running.Close()
+                             For Each f As Form In handled
+                                 f.Dispose()
+                             Next
+                             handled.Clear()
                          End Sub)
         If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
