@@ -484,6 +484,8 @@ Public Class Validation
                             ' segmentOffset of 52 is checked against byte 4148 of the file.
                             If address + segmentOffset > br.BaseStream.Length Then
                                 LogViolation("Seek for " & id & " points past the end of the file.", MsgType.ErrorMsg)
+                                ' There is no element there to read back.
+                                Return
                             End If
                         End If
                     End If
@@ -847,7 +849,7 @@ Public Class Validation
                     AspectRatioType = GetInteger(subNd.Text)
                 Case "54AA"
                     pixelCropBottom = GetInteger(subNd.Text)
-                Case "54AB"
+                Case "54BB"
                     pixelCropTop = GetInteger(subNd.Text)
                 Case "54CC"
                     pixelCropLeft = GetInteger(subNd.Text)
@@ -1057,9 +1059,10 @@ Public Class Validation
         tnText = tnText.Substring(0, stIndex).Trim
 
         If displayHex Then
-            ' On a failed hex parse TryParse sets rtValue to 0, not -1. Callers that test for 0
-            ' then treat the element as not yet recorded.
-            Long.TryParse(tnText, Globalization.NumberStyles.HexNumber, Nothing, rtValue)
+            ' This drops the two-character hex prefix before parsing. On a failed hex parse
+            ' TryParse sets rtValue to 0, not -1. Callers that test for 0 then treat the element
+            ' as not yet recorded.
+            Long.TryParse(tnText.Substring(2), Globalization.NumberStyles.HexNumber, Nothing, rtValue)
         Else
             If IsNumeric(tnText) Then
                 rtValue = CLng(tnText)
