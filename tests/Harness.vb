@@ -48,8 +48,6 @@ Friend Module Harness
 
     Private Sub StartUiThread()
         Dim ready As New ManualResetEvent(False)
-        ' The program's settings go to a registry of the tests' own.
-        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Path.GetTempPath(), "mkvdisplay-tests-registry"))
         Dim t As New Thread(Sub()
                                 uiControl = New Control()
                                 uiControl.CreateControl()
