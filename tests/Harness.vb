@@ -48,6 +48,8 @@ Friend Module Harness
 
     Private Sub StartUiThread()
         Dim ready As New ManualResetEvent(False)
+        Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "files")
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
         Dim t As New Thread(Sub()
                                 uiControl = New Control()
                                 uiControl.CreateControl()
@@ -81,6 +83,13 @@ Friend Module Harness
     ''' </summary>
     Friend Sub AnswerFileDialog(ByVal path As String)
         AnswerDialog(Of Form)(Sub(f)
+                                  ' Mono's dialog lists the folder on a thread of its own, which fails
+                                  ' if the dialog is gone before it ends.
+                                  Dim listed As Date = Date.Now.AddMilliseconds(300)
+                                  Do While Date.Now < listed
+                                      Application.DoEvents()
+                                      Thread.Sleep(10)
+                                  Loop
                                   Dim name As ComboBox = Descendants(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                                   name.Text = path
                                   CType(f.AcceptButton, Button).PerformClick()
@@ -127,6 +136,15 @@ Friend Module Harness
             End Try
         Next
     End Sub
+
+    ''' <summary>
+    ''' A new file name in a folder of the tests' own, kept small for the file dialogs.
+    ''' </summary>
+    Friend Function NewPath(ByVal extension As String) As String
+        Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "files")
+        Directory.CreateDirectory(folder)
+        Return Path.Combine(folder, Guid.NewGuid().ToString("N") & extension)
+    End Function
 
     ''' <summary>
     ''' Starts the program's main window anew, as a new run of the program does, and returns it.

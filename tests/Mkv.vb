@@ -89,7 +89,7 @@ Friend Module Mkv
     End Function
 
     Friend Function WriteMkv(ByVal ParamArray parts As Byte()()) As String
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".mkv")
+        Dim path As String = NewPath(".mkv")
         File.WriteAllBytes(path, parts.SelectMany(Function(p) p).ToArray())
         Return path
     End Function

@@ -6,7 +6,7 @@ Imports System.Xml
 Public Class SaveTests
 
     Private Shared Function SaveAs(ByVal main As MKVInfo, ByVal extension As String) As String
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension)
+        Dim path As String = NewPath(extension)
         AnswerFileDialog(path)
         main.mnuSaveToText.PerformClick()
         Return path

@@ -84,7 +84,7 @@ Public Class ValidationTests
     <Fact>
     Public Sub SaveWritesTheListToAFile()
         RunOnUi(Sub()
-                    Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
+                    Dim path As String = NewPath(".txt")
                     Dim list As New List(Of String)
                     Dim main As MKVInfo = OpenInProgram(SampleFile())
                     AnswerDialog(Of Validation)(Sub(v)
