@@ -315,6 +315,7 @@ Namespace Be.Windows.Forms
             Dim fore As Color = If(Enabled, ForeColor, SystemColors.GrayText)
 
             g.Clear(If(Enabled, BackColor, SystemColors.Control))
+            ControlPaint.DrawBorder3D(g, ClientRectangle, Border3DStyle.Sunken)
             If ColumnInfoVisible Then
                 For column As Integer = 0 To BytesPerLine - 1
                     DrawCell(g, column.ToString("X2"), HexX(column), 0, SystemColors.GrayText)
