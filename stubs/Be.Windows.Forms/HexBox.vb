@@ -107,8 +107,7 @@ Namespace Be.Windows.Forms
         ''' </summary>
         Public ReadOnly Property RequiredWidth As Integer
             Get
-                Return If(StringViewVisible, TextX(BytesPerLine), HexX(BytesPerLine)) + charWidth +
-                    vScrollBar.Width + (Width - ClientSize.Width)
+                Return If(StringViewVisible, TextX(BytesPerLine), HexX(BytesPerLine)) + charWidth + vScrollBar.Width
             End Get
         End Property
 
