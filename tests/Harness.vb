@@ -17,6 +17,7 @@ Friend Module Harness
     Private failure As Exception
     Private running As MKVInfo
     Private everyTick As Action
+    Private ReadOnly filesFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "files")
 
     ''' <summary>
     ''' The text of every message box shown since the test started.
@@ -48,8 +49,7 @@ Friend Module Harness
 
     Private Sub StartUiThread()
         Dim ready As New ManualResetEvent(False)
-        Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "files")
-        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        If Directory.Exists(filesFolder) Then Directory.Delete(filesFolder, True)
         Dim t As New Thread(Sub()
                                 uiControl = New Control()
                                 uiControl.CreateControl()
@@ -141,9 +141,8 @@ Friend Module Harness
     ''' A new file name in a folder of the tests' own, kept small for the file dialogs.
     ''' </summary>
     Friend Function NewPath(ByVal extension As String) As String
-        Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "files")
-        Directory.CreateDirectory(folder)
-        Return Path.Combine(folder, Guid.NewGuid().ToString("N") & extension)
+        Directory.CreateDirectory(filesFolder)
+        Return Path.Combine(filesFolder, Guid.NewGuid().ToString("N") & extension)
     End Function
 
     ''' <summary>
@@ -163,7 +162,9 @@ Friend Module Harness
         Return running
     End Function
 
-    ' Runs File > Validate and returns the Validation window's list.
+    ''' <summary>
+    ''' Runs File > Validate and returns the Validation window's list.
+    ''' </summary>
     Friend Function Validate(ByVal main As MKVInfo) As List(Of String)
         Dim list As New List(Of String)
         AnswerDialog(Of Validation)(Sub(v)
