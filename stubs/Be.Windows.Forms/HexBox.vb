@@ -129,7 +129,7 @@ Namespace Be.Windows.Forms
             ElseIf line >= top + VisibleLines() Then
                 top = line - VisibleLines() + 1
             End If
-            vScrollBar.Value = CInt(Math.Max(0, Math.Min(top, vScrollBar.Maximum - VisibleLines() + 1)))
+            ScrollTo(top)
         End Sub
 
         ''' <summary>
@@ -203,6 +203,13 @@ Namespace Be.Windows.Forms
             vScrollBar.LargeChange = VisibleLines()
         End Sub
 
+        ''' <summary>
+        ''' Makes line the top line, or the nearest line that leaves no room below the last.
+        ''' </summary>
+        Private Sub ScrollTo(ByVal line As Long)
+            vScrollBar.Value = CInt(Math.Max(0, Math.Min(line, vScrollBar.Maximum - VisibleLines() + 1)))
+        End Sub
+
         Private Sub MoveCaret(ByVal index As Long)
             ' Only a growing provider takes the caret past its last byte, where typing adds one.
             Dim last As Long = _byteProvider.Length - If(TypeOf _byteProvider Is DynamicByteProvider, 0, 1)
@@ -231,8 +238,7 @@ Namespace Be.Windows.Forms
 
         Protected Overrides Sub OnMouseWheel(ByVal e As MouseEventArgs)
             MyBase.OnMouseWheel(e)
-            Dim top As Integer = vScrollBar.Value - e.Delta \ 40
-            vScrollBar.Value = Math.Max(0, Math.Min(top, vScrollBar.Maximum - VisibleLines() + 1))
+            ScrollTo(vScrollBar.Value - e.Delta \ 40)
         End Sub
 
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
