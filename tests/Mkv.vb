@@ -17,7 +17,7 @@ Friend Module Mkv
     ''' An element: its ID, its size (one byte below 127, else eight) and its data.
     ''' </summary>
     Friend Function El(ByVal name As String, ByVal data As Byte()) As Byte()
-        Dim size As Byte() = BigEndian(data.Length, 8)
+        Dim size As Byte() = NumberToByteArray(CLng(data.Length), 8)
         If data.Length < 127 Then
             size = {CByte(&H80 Or data.Length)}
         Else
@@ -35,7 +35,7 @@ Friend Module Mkv
         Do While width < 8 AndAlso value >> (8 * width) <> 0
             width += 1
         Loop
-        Return El(name, BigEndian(value, width))
+        Return El(name, NumberToByteArray(value, width))
     End Function
 
     Friend Function S(ByVal name As String, ByVal text As String) As Byte()
@@ -44,10 +44,6 @@ Friend Module Mkv
 
     Friend Function F(ByVal name As String, ByVal value As Double) As Byte()
         Return El(name, BitConverter.GetBytes(value).Reverse().ToArray())
-    End Function
-
-    Private Function BigEndian(ByVal value As Long, ByVal width As Integer) As Byte()
-        Return BitConverter.GetBytes(value).Take(width).Reverse().ToArray()
     End Function
 
     Friend Function Header(Optional ByVal docType As String = "matroska", Optional ByVal maxSizeLength As Integer = 8,
