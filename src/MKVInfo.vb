@@ -804,6 +804,7 @@ Public Class MKVInfo
                 If rc = MsgBoxResult.Yes Then FileByteProvider.ApplyChanges()
             End If
             FileByteProvider.Dispose()
+            hexboxDisplay.ByteProvider = Nothing
 
             If closePanel Then
                 tvItems.Anchor = AnchorStyles.Left

@@ -33,6 +33,21 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub HexPanelClosedLeavesNodeClicksWorking()
+        RunOnUi(Sub()
+                    Dim path As String = SampleFile()
+                    Dim main As MKVInfo = OpenInProgram(path)
+                    main.mnuHexEdit.PerformClick()
+                    main.mnuHexEdit.PerformClick()
+                    Dim info As TreeNode = FindNode(main.tvItems.Nodes, "Info")
+                    CallPrivate(main.tvItems, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(info, MouseButtons.Left, 1, 0, 0))
+
+                    main.mnuHexEdit.PerformClick()
+                    Assert.Equal(New FileInfo(path).Length, main.hexboxDisplay.ByteProvider.Length)
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DisplayInHexSwitchesOffsetsAndSizes()
         RunOnUi(Sub()
                     Dim main As MKVInfo = OpenInProgram(SampleFile())
