@@ -209,7 +209,7 @@ Public Class MKVInfo
 
             mnuHexEdit.Checked = p.cbHexEdit.Checked
             hexEdit = p.cbHexEdit.Checked
-            If hexEdit Then OpenFileHex(True) ' true => open pannel
+            If hexEdit AndAlso fileName <> "" Then OpenFileHex(True) ' true => open pannel
 
             mnuDisplayHex.Checked = p.cbDisplayHex.Checked
             displayHex = p.cbDisplayHex.Checked
