@@ -238,6 +238,7 @@ Public Class MKVInfo
             End If
             If Not FindElementByAddress(tvItems.Nodes, gtaf.addr) Then LogError("Could not find an Element containing address " & gtaf.addr)
         End If
+        gtaf.Dispose()
 
     End Sub
 
@@ -269,6 +270,7 @@ Public Class MKVInfo
                 End If
             End If
         End If
+        fef.Dispose()
 
     End Sub
 
@@ -293,6 +295,7 @@ Public Class MKVInfo
                 foundFindNextStartingNode = False
             End If
         End If
+        fef.Dispose()
 
     End Sub
 
@@ -363,6 +366,7 @@ Public Class MKVInfo
             mnuFindNext.Enabled = True
 
         End If
+        fef.Dispose()
 
     End Sub
 

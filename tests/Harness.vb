@@ -101,6 +101,13 @@ Friend Module Harness
     End Function
 
     ''' <summary>
+    ''' Leaves the dialogs answered so far to the program alone, as a real run does.
+    ''' </summary>
+    Friend Sub ReleaseDialogs()
+        handled.Clear()
+    End Sub
+
+    ''' <summary>
     ''' Runs action at every tick of the dialog timer, such as while the program is busy.
     ''' </summary>
     Friend Sub OnEveryTick(ByVal action As Action)

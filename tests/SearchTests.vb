@@ -86,4 +86,28 @@ Public Class SearchTests
                 End Sub)
     End Sub
 
+    <Fact>
+    Public Sub SearchDialogsUsedOftenOutliveACollection()
+        RunOnUi(Sub()
+                    Dim main As MKVInfo = OpenInProgram(SampleFile())
+                    For i As Integer = 1 To 3
+                        Answer("", "0XZZ", "5")
+                        main.mnuGoToAddress.PerformClick()
+                        Answer("Seek")
+                        main.mnuFindElementByName.PerformClick()
+                        Answer("53AB")
+                        main.mnuFindElementByID.PerformClick()
+                        AnswerDialog(Of SearchForData)(Sub(d)
+                                                           d.tbString.Text = "TESTS"
+                                                           d.btnOK.PerformClick()
+                                                       End Sub)
+                        main.mnuFindData.PerformClick()
+                    Next
+                    ReleaseDialogs()
+                    GC.Collect()
+                    GC.WaitForPendingFinalizers()
+                    Assert.StartsWith("MuxingApp @ ", main.tvItems.SelectedNode.Text)
+                End Sub)
+    End Sub
+
 End Class
