@@ -464,15 +464,9 @@ Public Class MKVInfo
             displayHex = True
         End If
 
-        ' The bar advances one step per renamed node; totalNodes is the count of nodes added while
-        ' parsing.
-        pbSearch.Maximum = totalNodes
-        ssStatus.Visible = False
-        pbSearch.Visible = True
-        pbSearch.Value = 0
-
+        ' The values are read only from the file, so it is read again in the new base.
         tvItems.BeginUpdate()
-        ChangeNumberDisplay(tvItems.Nodes)
+        ReadFile(fileName)
         pbSearch.Visible = False
         ssStatus.Visible = True
         ssStatus.Text = ""
@@ -714,36 +708,6 @@ Public Class MKVInfo
         Return clusters
 
     End Function
-
-    ''' <summary>
-    ''' Rebuilds each node's text from the name before its first space and its MKID, so offsets and
-    ''' sizes switch between decimal and hex.
-    ''' </summary>
-    Private Sub ChangeNumberDisplay(ByVal tnc As TreeNodeCollection)
-        Dim mki As MKID
-        Dim nodeName As String
-        Dim idx As Integer
-
-        For Each tn As TreeNode In tnc
-            If cancel Then Return
-
-            idx = tn.Text.IndexOf(" ")
-            If idx = -1 Then
-                LogError(tn.Text & " is not a valid node name.")
-            Else
-                nodeName = tn.Text.Substring(0, idx)
-                mki = CType(tn.Tag, MKID)
-                tn.Text = GetTNText(nodeName, mki)
-                pbSearch.Value += 1
-                System.Windows.Forms.Application.DoEvents()
-            End If
-
-            If tn.Nodes.Count > 0 Then
-                ChangeNumberDisplay(tn.Nodes)
-            End If
-        Next
-
-    End Sub
 
     ''' <summary>
     ''' Match case comes from lastFindMatchCase, not a parameter, so callers set it first. Returns

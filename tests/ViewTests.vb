@@ -48,13 +48,19 @@ Public Class ViewTests
     End Sub
 
     <Fact>
-    Public Sub DisplayInHexSwitchesOffsetsAndSizes()
+    Public Sub DisplayInHexSwitchesOffsetsSizesAndValues()
         RunOnUi(Sub()
                     Dim main As MKVInfo = OpenInProgram(SampleFile())
+                    Dim decimalTree As String = TreeText(main.tvItems.Nodes)
+                    Dim problems As List(Of String) = Validate(main)
                     main.mnuDisplayHex.PerformClick()
                     Assert.Equal("EBML @ 0X0 size(0X28)", main.tvItems.Nodes(0).Text)
+                    Assert.Equal("EBMLVersion @ 0X5 size(0X4) = 0X1", main.tvItems.Nodes(0).FirstNode.Text)
+                    Assert.NotNull(FindNode(main.tvItems.Nodes, "DocType @ 0X15 size(0XB) = matroska"))
+                    Assert.Equal(problems, Validate(main))
+
                     main.mnuDisplayHex.PerformClick()
-                    Assert.Equal("EBML @ 0 size(40)", main.tvItems.Nodes(0).Text)
+                    Assert.Equal(decimalTree, TreeText(main.tvItems.Nodes))
                 End Sub)
     End Sub
 
