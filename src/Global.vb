@@ -365,6 +365,8 @@ Module [Global]
             b = br.ReadByte
             num = num + b
         Next
+        ' The first byte's top bit is the sign, so the byte D8 is -40.
+        If len > 0 AndAlso len < 8 AndAlso num >= 1L << (8 * len - 1) Then num -= 1L << (8 * len)
 
         Return num
 

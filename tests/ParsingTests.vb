@@ -23,6 +23,22 @@ Public Class ParsingTests
     End Sub
 
     <Fact>
+    Public Sub SignedIntegersKeepTheirSign()
+        RunOnUi(Sub()
+                    Dim group As Byte() = M("BlockGroup", El("ReferenceBlock", {&HD8}), El("DiscardPadding", {&HFF, &HB3, &HB4, &HC0}),
+                                            El("ReferenceBlock", {&H64}))
+                    Dim main As MKVInfo = OpenInProgram(WriteMkv(Header(), M("Segment", M("Cluster", group))))
+                    Dim tree As String = TreeText(main.tvItems.Nodes)
+
+                    Assert.Matches("ReferenceBlock @ \d+ size\(\d+\) = -40\r?\n", tree)
+                    Assert.Matches("DiscardPadding @ \d+ size\(\d+\) = -5000000\r?\n", tree)
+                    Assert.Matches("ReferenceBlock @ \d+ size\(\d+\) = 100\r?\n", tree)
+                    main.mnuDisplayHex.PerformClick()
+                    Assert.Matches("DiscardPadding @ 0X\w+ size\(0X\w+\) = 0XFFB3B4C0\r?\n", TreeText(main.tvItems.Nodes))
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AnUnknownIdBecomesJunkAndParsingGoesOn()
         RunOnUi(Sub()
                     Dim info As Byte() = M("Info", U("TimecodeScale", 1000000), El("5F5F", {7, 7}), S("MuxingApp", "tests"),
