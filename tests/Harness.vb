@@ -174,10 +174,18 @@ Friend Module Harness
     ''' </summary>
     Friend Function Validate(ByVal main As MKVInfo) As List(Of String)
         Dim list As New List(Of String)
-        AnswerDialog(Of Validation)(Sub(v)
-                                        list.AddRange(v.lbValidStatus.Items.Cast(Of String)())
-                                        v.Close()
-                                    End Sub)
+        Dim deadline As Date = Date.Now.AddSeconds(10)
+        ' The check runs in the dialog's Load, through DoEvents, so the list is read once it ends
+        ' with the count of voids and Start is back.
+        AnswerDialog(Of Validation)(Sub(v) OnEveryTick(Sub()
+                                                           Dim items As String() = v.lbValidStatus.Items.Cast(Of String)().ToArray()
+                                                           Dim done As Boolean = items.Length > 0 AndAlso items.Last().StartsWith("There were ")
+                                                           If (done AndAlso v.btnStartValidation.Text = "Start") OrElse Date.Now > deadline Then
+                                                               OnEveryTick(Nothing)
+                                                               list.AddRange(items)
+                                                               v.Close()
+                                                           End If
+                                                       End Sub))
         main.mnuValidate.PerformClick()
         Return list
     End Function
