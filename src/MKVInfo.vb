@@ -467,8 +467,6 @@ Public Class MKVInfo
         ' The values are read only from the file, so it is read again in the new base.
         tvItems.BeginUpdate()
         ReadFile(fileName)
-        pbSearch.Visible = False
-        ssStatus.Visible = True
         ssStatus.Text = ""
         tvItems.EndUpdate()
     End Sub
