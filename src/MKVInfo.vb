@@ -464,9 +464,9 @@ Public Class MKVInfo
             displayHex = True
         End If
 
-        ' The values are read only from the file, so it is read again in the new base.
+        ' The values are read only from the file, so an open file is read again in the new base.
         tvItems.BeginUpdate()
-        ReadFile(fileName)
+        If fileName <> "" Then ReadFile(fileName)
         ssStatus.Text = ""
         tvItems.EndUpdate()
     End Sub

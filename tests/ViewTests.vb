@@ -65,6 +65,18 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub DisplayInHexWithNoFileAppliesToTheNextFileOpened()
+        RunOnUi(Sub()
+                    Dim main As MKVInfo = StartProgram()
+                    main.mnuDisplayHex.PerformClick()
+                    AnswerFileDialog(SampleFile())
+                    main.mnuFileOpen.PerformClick()
+                    Assert.Equal("EBML @ 0X0 size(0X28)", main.tvItems.Nodes(0).Text)
+                    Assert.Empty(Messages)
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SkipClustersLeavesThemOutUntilTheFileIsReadAgain()
         RunOnUi(Sub()
                     Dim main As MKVInfo = OpenInProgram(SampleFile())
