@@ -375,6 +375,11 @@ Public Class MKVInfo
 
         Debug.WriteLine("entered find next")
 
+        ' a Find Data search goes on in the hex edit, so it needs to be open
+        If (lastFindDataBytes IsNot Nothing OrElse lastFindDataString <> "") AndAlso mnuHexEdit.Checked = False Then
+            mnuHexEdit_Click(Nothing, Nothing)
+        End If
+
         ' Only one kind of search is active at a time, since every Find command clears the other
         ' kinds. They are checked in this order: bytes, text, element ID.
         If lastFindDataBytes IsNot Nothing Then

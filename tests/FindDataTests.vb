@@ -35,6 +35,19 @@ Public Class FindDataTests
     End Sub
 
     <Fact>
+    Public Sub FindNextAfterTheHexPanelClosedOpensItAgain()
+        RunOnUi(Sub()
+                    Dim main As MKVInfo = OpenInProgram(SampleFile())
+                    FindData(main, Sub(d) d.tbString.Text = "TESTS")
+                    main.mnuHexEdit.PerformClick()
+                    main.mnuFindNext.PerformClick()
+                    Assert.True(main.hexboxDisplay.Visible)
+                    Assert.Equal(5L, main.hexboxDisplay.SelectionLength)
+                    Assert.StartsWith("MuxingApp @ ", main.tvItems.SelectedNode.Text)
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub FindUnicodeTextAndHexBytes()
         RunOnUi(Sub()
                     Dim main As MKVInfo = OpenInProgram(WriteMkv(Header(), Segment(El("Void", System.Text.Encoding.Unicode.GetBytes("Hi")))))
