@@ -65,10 +65,10 @@ Public Class Validation
     Dim segmentInfoOffset, tagsOffset, trackInfoOffset As Long
 
     'Lists the valid codecs.
-    Dim videoCodecs() As String = {"V_MS/VFW/FOURCC", "V_UNCOMPRESSE", "V_MPEG4/ISO/*",
+    Dim videoCodecs() As String = {"V_MS/VFW/FOURCC", "V_UNCOMPRESSED", "V_MPEG4/ISO/*",
                                    "V_MPEG*", "V_REAL/*", "V_QUICKTIME", "V_THEORA", "V_PRORES"}
     Dim audioCodecs() As String = {"A_MPEG/*", "A_PCM/*", "A_MPC", "A_AC3*", "A_ALAC",
-                                   "A_DTS*", "A_VORBIS", "A_FLAC", "A_REAL/*", "A_MS_ACM",
+                                   "A_DTS*", "A_VORBIS", "A_FLAC", "A_REAL/*", "A_MS/ACM",
                                    "A_AAC*", "A_QUICKTIME*", "A_TTA1", "A_WAVPACK4"}
     Dim subtitleCodecs() As String = {"S_TEXT/*", "S_IMAGE/BMP", "S_VOBSUB", "S_KATE"}
 
@@ -111,6 +111,32 @@ Public Class Validation
                 Return
             End Try
 
+            ' A new Start checks the tree afresh, so nothing found by an earlier run is kept.
+            cancel = False
+            firstNode = True
+            totalVoids = 0
+            numVoids = 0
+            docTypeVersion = Nothing
+            docTypeReadVersion = Nothing
+            SegmentInfoReferenced = False
+            TrackInfoReferenced = False
+            CuesReferenced = False
+            TagsReferenced = False
+            ChaptersReferenced = False
+            AttachmentsReferenced = False
+            SecondaryReferenced = False
+            foundSegInfo = False
+            foundSeekHead = False
+            foundCluster = False
+            attachmentsOffset = 0
+            chaptersOffset = 0
+            cuesOffset = 0
+            seekHeadOffset = 0
+            segmentInfoOffset = 0
+            tagsOffset = 0
+            trackInfoOffset = 0
+            tracks.Clear()
+
             btnStartValidation.Text = "Cancel"
             ' The walk runs on the UI thread. DoEvents repaints the button and lets a Cancel click
             ' be handled between nodes.
@@ -127,12 +153,14 @@ Public Class Validation
             ' and ValidateCueTrackPositions only accept tracks whose TrackEntry was visited
             ' earlier in the walk.
             For Each n As TreeNode In MKVInfo.tvItems.Nodes
+                CheckNode(n)
+                ' Checked after each node, so a Cancel in the last one stops the walk too. The flag
+                ' is cleared so that the next Start is not stopped straight away.
                 If cancel Then
-                    ' The flag is cleared so that the next Start is not stopped straight away.
                     cancel = False
+                    br.Close()
                     Return
                 End If
-                CheckNode(n)
             Next
 
             'Check to see that if an Element is referenced, there is a Seek to it.

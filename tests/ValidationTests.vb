@@ -24,6 +24,39 @@ Public Class ValidationTests
     End Sub
 
     <Fact>
+    Public Sub ACancelInTheLastElementGivesNoTotalsAndStartChecksAfresh()
+        RunOnUi(Sub()
+                    Dim seeks As Byte() = M("SeekHead", M("Seek", El("SeekID", IdBytes("Info")), U("SeekPosition", 3), El("Void", {0})))
+                    Dim main As MKVInfo = OpenInProgram(WriteMkv(Header(), Segment(seeks)))
+                    Dim runs As New List(Of String())
+                    ' The Void in the last Seek opens a box in the Segment, the last top-level
+                    ' element. Cancel is clicked while it is open, as a click that DoEvents lets in
+                    ' runs within the check, and Start once the check is back.
+                    OnEveryTick(Sub()
+                                    Dim v As Validation = Application.OpenForms.OfType(Of Validation)().FirstOrDefault()
+                                    If v Is Nothing OrElse runs.Count > 0 Then Return
+                                    If v.btnStartValidation.Text = "Cancel" Then
+                                        If Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal AndAlso f IsNot v) Then CallPrivate(v.btnStartValidation, "OnClick", EventArgs.Empty)
+                                    Else
+                                        runs.Add(v.lbValidStatus.Items.Cast(Of String)().ToArray())
+                                        ' After the tick, so that the timer answers the box again.
+                                        v.BeginInvoke(New Action(Sub()
+                                                                     v.btnStartValidation.PerformClick()
+                                                                     runs.Add(v.lbValidStatus.Items.Cast(Of String)().Skip(runs(0).Length).ToArray())
+                                                                     v.Close()
+                                                                 End Sub))
+                                    End If
+                                End Sub)
+                    AnswerDialog(Of Validation)(Sub(v) Assert.True(v.Modal))
+                    main.mnuValidate.PerformClick()
+
+                    Assert.DoesNotContain(runs(0), Function(s) s.StartsWith("There were "))
+                    Assert.DoesNotContain(runs(1), Function(s) s.StartsWith("Multiple "))
+                    Assert.Equal("There were 2 voids for 6 bytes.", runs(1).Last())
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub WithNoFileThereIsNothingToValidate()
         RunOnUi(Sub()
                     StartProgram().mnuValidate.PerformClick()
