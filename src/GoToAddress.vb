@@ -22,11 +22,10 @@ Public Class GoToAddress
                         Me.DialogResult = DialogResult.None
                     End If
                 Else
-                    If Not IsNumeric(tbAddress.Text.Trim) Then
+                    ' A whole number in the Long range is read; a fraction or a larger number is refused.
+                    If Not Long.TryParse(tbAddress.Text.Trim, Me.addr) Then
                         LogError(tbAddress.Text + " is not a valid decimal address.")
                         Me.DialogResult = DialogResult.None
-                    Else
-                        Me.addr = CLng(tbAddress.Text.Trim)
                     End If
                 End If
             End If

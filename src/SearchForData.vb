@@ -43,19 +43,19 @@ Public Class SearchForData
     End Sub
 
     Private Sub cbMatchCase_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbMatchCase.CheckedChanged
-        If cbUnicode.Checked AndAlso cbMatchCase.Checked Then
+        If cbUnicode.Checked AndAlso Not cbMatchCase.Checked Then
             LogError("Case insensitive matching for Unicode not supported.")
-            cbMatchCase.Checked = False
+            cbMatchCase.Checked = True
         End If
     End Sub
 
     Private Sub cbUnicode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbUnicode.CheckedChanged
-        ' Both boxes apply the same rule, so whichever is ticked second clears Match case.
-        ' Clearing it re-runs cbMatchCase_CheckedChanged, but the condition is then false and it
-        ' stops.
-        If cbUnicode.Checked AndAlso cbMatchCase.Checked Then
+        ' Both boxes apply the same rule: a Unicode search matches the exact bytes, so Match case is
+        ' ticked with it and stays ticked. Ticking it re-runs cbMatchCase_CheckedChanged, but the
+        ' condition is then false and it stops.
+        If cbUnicode.Checked AndAlso Not cbMatchCase.Checked Then
             LogError("Case insensitive matching for Unicode not supported.")
-            cbMatchCase.Checked = False
+            cbMatchCase.Checked = True
         End If
     End Sub
 End Class

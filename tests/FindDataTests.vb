@@ -53,10 +53,12 @@ Public Class FindDataTests
                     Dim main As MKVInfo = OpenInProgram(WriteMkv(Header(), Segment(El("Void", System.Text.Encoding.Unicode.GetBytes("Hi")))))
                     FindData(main, Sub(d)
                                        d.tbString.Text = "Hi"
-                                       d.cbMatchCase.Checked = True
                                        d.cbUnicode.Checked = True
+                                       Assert.True(d.cbMatchCase.Checked)
+                                       d.cbMatchCase.Checked = False
+                                       Assert.True(d.cbMatchCase.Checked)
                                    End Sub)
-                    Assert.Equal({"Case insensitive matching for Unicode not supported."}, Messages)
+                    Assert.Equal(Enumerable.Repeat("Case insensitive matching for Unicode not supported.", 2), Messages)
                     Assert.Same(main.tvItems.Nodes(1).LastNode, main.tvItems.SelectedNode)
 
                     FindData(main, Sub(d)
