@@ -431,7 +431,55 @@ Module GenCode
         '<element name="AlphaMode" path="\Segment/Tracks/TrackEntry/Video/AlphaMode" id="0x53C0" minOccurs="0" maxOccurs="1" range="not 0" default="0" length="0+" webm="1">
         MKVItems.Add("53C0", New MKVItem("Track", "AlphaMode", "53C0", "Alpha Video Mode. Presence of this element indicates that the BlockAdditional element could contain Alpha data.", 4, "u", "False", "False"))
         '<element name="Colour" path="\Segment/Tracks/TrackEntry/Video/Colour" id="0x55B0" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
-        MKVItems.Add("55B0", New MKVItem("Track", "Colour", "55B0", "Settings describing the colour format.", 4, "u", "False", "False"))
+        MKVItems.Add("55B0", New MKVItem("Track", "Colour", "55B0", "Settings describing the colour format.", 4, "m", "False", "True"))
+        '<element name="MatrixCoefficients" path="\Segment/Tracks/TrackEntry/Video/Colour/MatrixCoefficients" id="0x55B1" minOccurs="0" maxOccurs="1" range="" default="2" length="0+">
+        MKVItems.Add("55B1", New MKVItem("Track", "MatrixCoefficients", "55B1", "The Matrix Coefficients of the video used to derive luma and chroma values from red, green and blue colour primaries (0: GBR, 1: BT709, 2: unspecified, ...).", 5, "u", "False", "False"))
+        '<element name="BitsPerChannel" path="\Segment/Tracks/TrackEntry/Video/Colour/BitsPerChannel" id="0x55B2" minOccurs="0" maxOccurs="1" range="" default="0" length="0+">
+        MKVItems.Add("55B2", New MKVItem("Track", "BitsPerChannel", "55B2", "Number of decoded bits per channel. A value of 0 indicates that the BitsPerChannel is unspecified.", 5, "u", "False", "False"))
+        '<element name="ChromaSubsamplingHorz" path="\Segment/Tracks/TrackEntry/Video/Colour/ChromaSubsamplingHorz" id="0x55B3" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55B3", New MKVItem("Track", "ChromaSubsamplingHorz", "55B3", "The amount of pixels to remove in the Cr and Cb channels for every pixel not removed horizontally.", 5, "u", "False", "False"))
+        '<element name="ChromaSubsamplingVert" path="\Segment/Tracks/TrackEntry/Video/Colour/ChromaSubsamplingVert" id="0x55B4" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55B4", New MKVItem("Track", "ChromaSubsamplingVert", "55B4", "The amount of pixels to remove in the Cr and Cb channels for every pixel not removed vertically.", 5, "u", "False", "False"))
+        '<element name="CbSubsamplingHorz" path="\Segment/Tracks/TrackEntry/Video/Colour/CbSubsamplingHorz" id="0x55B5" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55B5", New MKVItem("Track", "CbSubsamplingHorz", "55B5", "The amount of pixels to remove in the Cb channel for every pixel not removed horizontally. This is additive with ChromaSubsamplingHorz.", 5, "u", "False", "False"))
+        '<element name="CbSubsamplingVert" path="\Segment/Tracks/TrackEntry/Video/Colour/CbSubsamplingVert" id="0x55B6" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55B6", New MKVItem("Track", "CbSubsamplingVert", "55B6", "The amount of pixels to remove in the Cb channel for every pixel not removed vertically. This is additive with ChromaSubsamplingVert.", 5, "u", "False", "False"))
+        '<element name="ChromaSitingHorz" path="\Segment/Tracks/TrackEntry/Video/Colour/ChromaSitingHorz" id="0x55B7" minOccurs="0" maxOccurs="1" range="" default="0" length="0+">
+        MKVItems.Add("55B7", New MKVItem("Track", "ChromaSitingHorz", "55B7", "How chroma is subsampled horizontally (0: unspecified, 1: left collocated, 2: half).", 5, "u", "False", "False"))
+        '<element name="ChromaSitingVert" path="\Segment/Tracks/TrackEntry/Video/Colour/ChromaSitingVert" id="0x55B8" minOccurs="0" maxOccurs="1" range="" default="0" length="0+">
+        MKVItems.Add("55B8", New MKVItem("Track", "ChromaSitingVert", "55B8", "How chroma is subsampled vertically (0: unspecified, 1: top collocated, 2: half).", 5, "u", "False", "False"))
+        '<element name="Range" path="\Segment/Tracks/TrackEntry/Video/Colour/Range" id="0x55B9" minOccurs="0" maxOccurs="1" range="" default="0" length="0+">
+        MKVItems.Add("55B9", New MKVItem("Track", "Range", "55B9", "Clipping of the colour ranges (0: unspecified, 1: broadcast range, 2: full range, 3: defined by MatrixCoefficients and TransferCharacteristics).", 5, "u", "False", "False"))
+        '<element name="TransferCharacteristics" path="\Segment/Tracks/TrackEntry/Video/Colour/TransferCharacteristics" id="0x55BA" minOccurs="0" maxOccurs="1" range="" default="2" length="0+">
+        MKVItems.Add("55BA", New MKVItem("Track", "TransferCharacteristics", "55BA", "The transfer characteristics of the video (1: BT709, 2: unspecified, 16: SMPTE ST 2084, 18: ARIB STD-B67 (HLG), ...).", 5, "u", "False", "False"))
+        '<element name="Primaries" path="\Segment/Tracks/TrackEntry/Video/Colour/Primaries" id="0x55BB" minOccurs="0" maxOccurs="1" range="" default="2" length="0+">
+        MKVItems.Add("55BB", New MKVItem("Track", "Primaries", "55BB", "The colour primaries of the video (1: BT709, 2: unspecified, 9: BT2020, ...).", 5, "u", "False", "False"))
+        '<element name="MaxCLL" path="\Segment/Tracks/TrackEntry/Video/Colour/MaxCLL" id="0x55BC" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55BC", New MKVItem("Track", "MaxCLL", "55BC", "Maximum brightness of a single pixel (Maximum Content Light Level) in candelas per square meter (cd/m2).", 5, "u", "False", "False"))
+        '<element name="MaxFALL" path="\Segment/Tracks/TrackEntry/Video/Colour/MaxFALL" id="0x55BD" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55BD", New MKVItem("Track", "MaxFALL", "55BD", "Maximum brightness of a single full frame (Maximum Frame-Average Light Level) in candelas per square meter (cd/m2).", 5, "u", "False", "False"))
+        '<element name="MasteringMetadata" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata" id="0x55D0" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55D0", New MKVItem("Track", "MasteringMetadata", "55D0", "SMPTE 2086 mastering data.", 5, "m", "False", "True"))
+        '<element name="PrimaryRChromaticityX" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata/PrimaryRChromaticityX" id="0x55D1" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55D1", New MKVItem("Track", "PrimaryRChromaticityX", "55D1", "Red X chromaticity coordinate as defined by CIE 1931.", 6, "f", "False", "False"))
+        '<element name="PrimaryRChromaticityY" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata/PrimaryRChromaticityY" id="0x55D2" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55D2", New MKVItem("Track", "PrimaryRChromaticityY", "55D2", "Red Y chromaticity coordinate as defined by CIE 1931.", 6, "f", "False", "False"))
+        '<element name="PrimaryGChromaticityX" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata/PrimaryGChromaticityX" id="0x55D3" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55D3", New MKVItem("Track", "PrimaryGChromaticityX", "55D3", "Green X chromaticity coordinate as defined by CIE 1931.", 6, "f", "False", "False"))
+        '<element name="PrimaryGChromaticityY" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata/PrimaryGChromaticityY" id="0x55D4" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55D4", New MKVItem("Track", "PrimaryGChromaticityY", "55D4", "Green Y chromaticity coordinate as defined by CIE 1931.", 6, "f", "False", "False"))
+        '<element name="PrimaryBChromaticityX" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata/PrimaryBChromaticityX" id="0x55D5" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55D5", New MKVItem("Track", "PrimaryBChromaticityX", "55D5", "Blue X chromaticity coordinate as defined by CIE 1931.", 6, "f", "False", "False"))
+        '<element name="PrimaryBChromaticityY" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata/PrimaryBChromaticityY" id="0x55D6" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55D6", New MKVItem("Track", "PrimaryBChromaticityY", "55D6", "Blue Y chromaticity coordinate as defined by CIE 1931.", 6, "f", "False", "False"))
+        '<element name="WhitePointChromaticityX" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata/WhitePointChromaticityX" id="0x55D7" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55D7", New MKVItem("Track", "WhitePointChromaticityX", "55D7", "White X chromaticity coordinate as defined by CIE 1931.", 6, "f", "False", "False"))
+        '<element name="WhitePointChromaticityY" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata/WhitePointChromaticityY" id="0x55D8" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55D8", New MKVItem("Track", "WhitePointChromaticityY", "55D8", "White Y chromaticity coordinate as defined by CIE 1931.", 6, "f", "False", "False"))
+        '<element name="LuminanceMax" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata/LuminanceMax" id="0x55D9" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55D9", New MKVItem("Track", "LuminanceMax", "55D9", "Maximum luminance. Represented in candelas per square meter (cd/m2).", 6, "f", "False", "False"))
+        '<element name="LuminanceMin" path="\Segment/Tracks/TrackEntry/Video/Colour/MasteringMetadata/LuminanceMin" id="0x55DA" minOccurs="0" maxOccurs="1" range="" default="" length="0+">
+        MKVItems.Add("55DA", New MKVItem("Track", "LuminanceMin", "55DA", "Minimum luminance. Represented in candelas per square meter (cd/m2).", 6, "f", "False", "False"))
         '<element name="OldStereoMode" path="\Segment/Tracks/TrackEntry/Video/OldStereoMode" id="0x53B9" minOccurs="0" maxOccurs="1" range="0-3" default="" length="0+" maxver="0">
         MKVItems.Add("53B9", New MKVItem("Track", "OldStereoMode", "53B9", "DEPRECATED, DO NOT USE. Bogus StereoMode value used in old versions of libmatroska. (0: mono, 1: right eye, 2: left eye, 3: both eyes).", 4, "u", "False", "False"))
         '<element name="PixelWidth" path="\Segment/Tracks/TrackEntry/Video/PixelWidth" id="0xB0" minOccurs="1" maxOccurs="1" range="not 0" default="" length="0+" webm="1">

@@ -408,12 +408,13 @@ Module [Global]
     End Function
 
     ''' <summary>
-    ''' Length 4 is read as a Single and any other length as an 8-byte Double. The bytes are
-    ''' reversed because the file stores them big-endian, while BitConverter reads in host order,
-    ''' which is little-endian on Windows.
+    ''' Length 0 is 0 and reads nothing, length 4 is read as a Single and any other length as an
+    ''' 8-byte Double. The bytes are reversed because the file stores them big-endian, while
+    ''' BitConverter reads in host order, which is little-endian on Windows.
     ''' </summary>
     Friend Function ReadFloat(ByVal br As System.IO.BinaryReader, ByVal len As Long) As Double
         Dim bytes As Integer = len
+        If len = 0 Then Return 0
         If len = 4 Then
             Dim ba(3), rev(3) As Byte
             ba = br.ReadBytes(4)
@@ -469,9 +470,9 @@ Module [Global]
 
     Friend Function DisplayInt(ByVal o As Object) As String
         If displayHex Then
-            Return "0X" + Hex(CInt(o))
+            Return "0X" + Hex(CLng(o))
         End If
-        Return CInt(o).ToString
+        Return CLng(o).ToString
     End Function
 
     Friend Function DisplayString(ByVal o As Object) As String
@@ -540,14 +541,15 @@ Module [Global]
         Dim laceTypes() As String = {"no", "Xiph", "fixed-size", "EBML"}
 
         Dim nextField As Integer = GetIntFromBytes(bytes, 0, trackNum)
-        ' The two timecode bytes are combined big-endian and scaled down by 1000: &H01 &HF4 is
-        ' 500, shown as 0.5. This is added to lastClusterTimecode, which must use the same units.
-        tcTotal = CDec((CInt(bytes(nextField)) << 8) + bytes(nextField + 1))
+        ' The two timecode bytes are a signed big-endian number scaled down by 1000: &H01 &HF4 is
+        ' 500, shown as 0.5, and &HFF &HFE is -2. This is added to lastClusterTimecode, which must
+        ' use the same units. Shifting the first byte to the top and back keeps its sign.
+        tcTotal = CDec((CInt(bytes(nextField)) << 24 >> 16) + bytes(nextField + 1))
         tcTotal /= 1000
 
         nextField += 2
 
-        If (bytes(nextField) And &H10) > 0 Then invisible = True
+        If (bytes(nextField) And &H8) > 0 Then invisible = True
         ' The lacing bits, &H6, give 0 to 3, so the laceTypes index is always in range.
         lace = (bytes(nextField) And &H6) >> 1
         s.Append(" (")
@@ -572,13 +574,13 @@ Module [Global]
         Dim laceTypes() As String = {"no", "Xiph", "fixed-size", "EBML"}
 
         Dim nextField As Integer = GetIntFromBytes(bytes, 0, trackNum)
-        tcTotal = CDec((CInt(bytes(nextField)) << 8) + bytes(nextField + 1))
+        tcTotal = CDec((CInt(bytes(nextField)) << 24 >> 16) + bytes(nextField + 1))
         tcTotal /= 1000
 
         nextField += 2
 
         If (bytes(nextField) And &H80) > 0 Then keyframe = True
-        If (bytes(nextField) And &H10) > 0 Then invisible = True
+        If (bytes(nextField) And &H8) > 0 Then invisible = True
         lace = (bytes(nextField) And &H6) >> 1
         s.Append(" (")
         If keyframe Then s.Append("key, ")

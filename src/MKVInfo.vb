@@ -301,7 +301,7 @@ Public Class MKVInfo
 
     Private Sub mnuFindData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFindData.Click
         Dim fef As New SearchForData
-        Dim rc As Integer
+        Dim rc As Long
         Dim hexStr As System.Text.StringBuilder
 
         ' need hex edit open to find data
@@ -371,7 +371,7 @@ Public Class MKVInfo
     End Sub
 
     Private Sub mnuFindNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFindNext.Click
-        Dim rc As Integer
+        Dim rc As Long
 
         Debug.WriteLine("entered find next")
 
@@ -555,7 +555,8 @@ Public Class MKVInfo
     ''' <summary>
     ''' Opening the panel widens the form by the hex box width plus 5 and places the box 2 pixels
     ''' right of the tree. The original widths are kept for CloseFileHex to restore. A panel that is
-    ''' already visible only gets a new provider for fileName.
+    ''' already visible only gets a new provider for fileName, once CloseFileHex has offered to save
+    ''' the old one's pending edits and disposed it.
     ''' </summary>
     Private Sub OpenFileHex(ByVal openPanel As Boolean)
 
@@ -575,6 +576,7 @@ Public Class MKVInfo
                 hexboxDisplay.Height = tvItems.Height
             End If
         Else
+            CloseFileHex(False)
             FileByteProvider = New Be.Windows.Forms.FileByteProvider(fileName)
             hexboxDisplay.ByteProvider = FileByteProvider
         End If
@@ -582,7 +584,7 @@ Public Class MKVInfo
     End Sub
 
     Private Sub SaveToXML(ByVal fn As String)
-        Dim writer As XmlWriter
+        Dim writer As XmlWriter = Nothing
         Dim settings As New XmlWriterSettings
         Dim rc As MsgBoxResult
 
@@ -614,6 +616,7 @@ Public Class MKVInfo
             writer.Close()
 
         Catch ex As Exception
+            If writer IsNot Nothing Then writer.Close()
             LogError("Failed creating XML file. " & ex.Message)
         End Try
 
@@ -675,11 +678,13 @@ Public Class MKVInfo
             Exit Sub
         End Try
 
-        For Each tn As TreeNode In tvItems.Nodes
-            PrintNodeToText(sw, tab, tn)
-        Next
-
-        sw.Close()
+        Try
+            For Each tn As TreeNode In tvItems.Nodes
+                PrintNodeToText(sw, tab, tn)
+            Next
+        Finally
+            sw.Close()
+        End Try
 
     End Sub
 
@@ -716,7 +721,7 @@ Public Class MKVInfo
     ''' Match case comes from lastFindMatchCase, not a parameter, so callers set it first. Returns
     ''' -1 when not found, -2 when cancelled, or the match position, whose element is then selected.
     ''' </summary>
-    Private Function FindString(ByVal s As String) As Integer
+    Private Function FindString(ByVal s As String) As Long
         Dim fo As New FindOptions
         Dim pos As Long
 
@@ -734,14 +739,14 @@ Public Class MKVInfo
             End If
         End If
 
-        Return CInt(pos)
+        Return pos
 
     End Function
 
     ''' <summary>
     ''' Uses the same result codes as FindString.
     ''' </summary>
-    Private Function FindBytes(ByVal bytes As Byte()) As Integer
+    Private Function FindBytes(ByVal bytes As Byte()) As Long
         Dim fo As New FindOptions
         Dim pos As Long
 
@@ -758,7 +763,7 @@ Public Class MKVInfo
             End If
         End If
 
-        Return CInt(pos)
+        Return pos
 
     End Function
 
@@ -771,7 +776,8 @@ Public Class MKVInfo
 
         If FileByteProvider IsNot Nothing Then
             If FileByteProvider.HasChanges Then
-                rc = MsgBox(fileName & " has changed.  Save changes?", MsgBoxStyle.YesNo)
+                ' The provider's own file is named, as fileName may already be the next file's.
+                rc = MsgBox(FileByteProvider.FileName & " has changed.  Save changes?", MsgBoxStyle.YesNo)
                 If rc = MsgBoxResult.Yes Then FileByteProvider.ApplyChanges()
             End If
             FileByteProvider.Dispose()
@@ -831,13 +837,18 @@ Public Class MKVInfo
         Me.Text = "MKVInfo - " & fn
         tvItems.Nodes.Clear()
         totalNodes = 0
+        ' A flag left set by an abort in an earlier read would stop this one at once.
+        cancel = False
         SeekTargets = New System.Collections.ArrayList
         fileSize = br.BaseStream.Length
 
         ' Top-level elements are read back to back until the end of the file. Each container's
         ' children are parsed by recursion before the next top-level element.
         Do While br.BaseStream.Position < fileSize
-            If cancel Then Exit Sub
+            If cancel Then
+                br.Close()
+                Exit Sub
+            End If
             mki = GetID(br)
             mkvi = MKVItems(mki.ID)
 
@@ -850,6 +861,8 @@ Public Class MKVInfo
                 tn = New TreeNode(GetTNText(mkvi.name, mki))
                 tn.Tag = mki
                 tvItems.Nodes.Add(tn)
+                ' Its data is skipped, so that the next element is read from its ID.
+                br.BaseStream.Seek(mki.len, IO.SeekOrigin.Current)
             Else
                 ' if it's a container, fill in the node info here, then
                 ' recurse to get the contained items
@@ -1110,7 +1123,7 @@ Public Class MKVInfo
             ' at 1025.
             br.BaseStream.Seek(mki.len - 1, IO.SeekOrigin.Current)
 
-            Dim rc As Integer = SearchForGoodLocation(br.BaseStream.Position, attempt + 1)
+            Dim rc As Long = SearchForGoodLocation(br.BaseStream.Position, attempt + 1)
 
             ' if rc == -2, went too far and found too many bogus chars in row
             ' revert to last good link

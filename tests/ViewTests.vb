@@ -29,6 +29,15 @@ Public Class ViewTests
                     Assert.Equal(path & " has changed.  Save changes?", Messages.Last())
                     Assert.False(main.hexboxDisplay.Visible)
                     Assert.Equal(before, File.ReadAllBytes(path))
+
+                    ' Another file opened while the panel shows an edit asks for it too.
+                    main.mnuHexEdit.PerformClick()
+                    TypeKeys(main.hexboxDisplay, "00")
+                    AnswerBox(DialogResult.Yes)
+                    AnswerFileDialog(SampleFile())
+                    main.mnuFileOpen.PerformClick()
+                    Assert.Equal(path & " has changed.  Save changes?", Messages(2))
+                    Assert.Equal(0, File.ReadAllBytes(path)(0))
                 End Sub)
     End Sub
 

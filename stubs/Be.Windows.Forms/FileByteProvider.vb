@@ -27,6 +27,12 @@ Namespace Be.Windows.Forms
             End Get
         End Property
 
+        Public ReadOnly Property FileName As String
+            Get
+                Return stream.Name
+            End Get
+        End Property
+
         Public ReadOnly Property HasChanges As Boolean
             Get
                 Return changes.Count > 0
