@@ -468,11 +468,11 @@ Module [Global]
         Return CULng(o).ToString
     End Function
 
+    ''' <summary>
+    ''' ReadInt gives a Long, so it shows as DisplayLong shows it.
+    ''' </summary>
     Friend Function DisplayInt(ByVal o As Object) As String
-        If displayHex Then
-            Return "0X" + Hex(CLng(o))
-        End If
-        Return CLng(o).ToString
+        Return DisplayLong(o)
     End Function
 
     Friend Function DisplayString(ByVal o As Object) As String

@@ -781,6 +781,9 @@ Public Class MKVInfo
                 If rc = MsgBoxResult.Yes Then FileByteProvider.ApplyChanges()
             End If
             FileByteProvider.Dispose()
+            ' Dropped as well, so that a second close, as OpenFileHex makes after ReadFile's, has
+            ' nothing to ask about or dispose.
+            FileByteProvider = Nothing
             hexboxDisplay.ByteProvider = Nothing
 
             If closePanel Then
