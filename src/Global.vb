@@ -166,7 +166,6 @@ Module [Global]
     ''' </summary>
     Friend Function GetID(ByVal br As System.IO.BinaryReader) As MKID
         Dim startOfID As Long = br.BaseStream.Position
-        Dim cur As Long = startOfID
         Dim b As Byte = br.ReadByte()
         Dim idLen As Integer = IDLength(b)
         ' Each byte is formatted without padding, so &H42 &H05 gives "425". Any ID compared with
@@ -180,10 +179,9 @@ Module [Global]
 
         Dim ret As New MKID()
         ret.ID = id
-        ret.offset = cur
-        ret.IDLen = CInt(br.BaseStream.Position - cur)
+        ret.offset = startOfID
+        ret.IDLen = CInt(br.BaseStream.Position - startOfID)
 
-        cur = br.BaseStream.Position
         ret.len = GetDataSize(br, ret.dsLen)
 
         If Not ret.len = -1 Then
@@ -293,7 +291,7 @@ Module [Global]
 
         For i As Integer = len - 1 To 0 Step -1
             ret(addr) = b(i)
-            System.Threading.Interlocked.Increment(addr)
+            addr += 1
         Next i
 
         Return ret
@@ -391,15 +389,13 @@ Module [Global]
     Friend Function ReadString(ByVal br As System.IO.BinaryReader, ByVal len As Long) As String
         Dim ba As Byte() = br.ReadBytes(BoundedLength(br, len))
         Dim asc As New System.Text.ASCIIEncoding()
-        Dim Str As String = asc.GetString(ba)
-        Return Str
+        Return asc.GetString(ba)
     End Function
 
     Friend Function ReadUTF8(ByVal br As System.IO.BinaryReader, ByVal len As Long) As String
         Dim ba As Byte() = br.ReadBytes(BoundedLength(br, len))
         Dim uEncoder As New System.Text.UTF8Encoding()
-        Dim Str As String = uEncoder.GetString(ba)
-        Return Str
+        Return uEncoder.GetString(ba)
     End Function
 
     Friend Function ReadBinary(ByVal br As System.IO.BinaryReader, ByVal len As Long) As Byte()
@@ -413,7 +409,6 @@ Module [Global]
     ''' BitConverter reads in host order, which is little-endian on Windows.
     ''' </summary>
     Friend Function ReadFloat(ByVal br As System.IO.BinaryReader, ByVal len As Long) As Double
-        Dim bytes As Integer = len
         If len = 0 Then Return 0
         If len = 4 Then
             Dim ba(3), rev(3) As Byte
@@ -422,7 +417,6 @@ Module [Global]
             rev(1) = ba(2)
             rev(2) = ba(1)
             rev(3) = ba(0)
-            Dim f As Single = System.BitConverter.ToSingle(rev, 0)
             Return System.BitConverter.ToSingle(rev, 0)
         Else
             Dim ba(7), rev(7) As Byte
