@@ -18,7 +18,7 @@ Public Class MKVInfo
     Private tab As Char = vbTab
     Private br As BinaryReader
     Private fileSize As Long
-    Private lastPercentComplete As Object = -1
+    Private lastPercentComplete As Integer = -1
     Private displayFont As Font
     Private lastFindNode As TreeNode
     Private lastFindByID As String

@@ -42,7 +42,7 @@ Public Class Validation
     Dim numVoids As Integer
 
     'Holds the doctype version and read version to be compared.
-    Dim docTypeVersion, docTypeReadVersion As Object
+    Dim docTypeVersion, docTypeReadVersion As Integer
 
     'Set to true when Specific Element is referenced
     Dim SegmentInfoReferenced As Boolean
@@ -116,8 +116,8 @@ Public Class Validation
             firstNode = True
             totalVoids = 0
             numVoids = 0
-            docTypeVersion = Nothing
-            docTypeReadVersion = Nothing
+            docTypeVersion = 0
+            docTypeReadVersion = 0
             SegmentInfoReferenced = False
             TrackInfoReferenced = False
             CuesReferenced = False
