@@ -31,7 +31,6 @@ Public Class MKVInfo
     Friend FileByteProvider As FileByteProvider
     Friend origTvWidth As Integer ' tvItems width
     Friend origFormWidth As Integer 'the window width                           
-    Friend totalNodes As Integer '# of nodes (elements) in the tvItems list
 
     Private Sub mainform_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim fontFamilyName As String
@@ -839,7 +838,6 @@ Public Class MKVInfo
 
         Me.Text = "MKVInfo - " & fn
         tvItems.Nodes.Clear()
-        totalNodes = 0
         ' A flag left set by an abort in an earlier read would stop this one at once.
         cancel = False
         SeekTargets = New System.Collections.ArrayList
@@ -877,7 +875,6 @@ Public Class MKVInfo
                 tvItems.Nodes.Add(tn)
             End If
 
-            totalNodes += 1
         Loop
 
         br.Close()
@@ -969,7 +966,6 @@ Public Class MKVInfo
                     tn = New TreeNode(GetTNText(mkvi.name, mki))
                     tn.Tag = mki
                     parentTN.Nodes.Add(tn)
-                    totalNodes += 1
                     cancel = False
                 End If
             Else
@@ -977,9 +973,8 @@ Public Class MKVInfo
                 ' handle special cases
                 ' if skipClusters => just go to the next element ... saves LOTS of memory for big files
                 If skipClusters AndAlso mkvi.name = "Cluster" Then
-                    ' Skipped clusters get no node and do not count toward totalNodes. Their
-                    ' positions are not kept, which is why turning the option off asks to re-read
-                    ' the file.
+                    ' Skipped clusters get no node. Their positions are not kept, which is why
+                    ' turning the option off asks to re-read the file.
                     br.BaseStream.Seek(mki.len, IO.SeekOrigin.Current)
                 Else
                     ' keep track cues or seek targets
@@ -994,7 +989,6 @@ Public Class MKVInfo
                         ReadContainer(tn, mki.len)
                         tn.Tag = mki
                         parentTN.Nodes.Add(tn)
-                        totalNodes += 1
                     Else
                         ' not a container, so add this node
                         tn = New TreeNode(GetTNText(mkvi.name, mki))
@@ -1065,7 +1059,6 @@ Public Class MKVInfo
                         End If
                         tn.Tag = mki
                         parentTN.Nodes.Add(tn)
-                        totalNodes += 1
                     End If
                 End If
             End If
